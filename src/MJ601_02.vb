@@ -1,0 +1,3 @@
+Partial Public Class MJ601_02
+
+End Class
