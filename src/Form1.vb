@@ -1581,6 +1581,34 @@ Public Class Form1
     End Sub
 #End Region
 
+#Region "Excel 連続変換"
+    ' 選択セルから下へ、同じ種類のデータが続く間 変換する
+    Private Sub Excel_MJStringConvert_Continue()
+        ExcelConvert_Continue("名前等文字列", AddressOf Excel_MJStringConvert)
+    End Sub
+
+    Private Sub Excel_MJNumberConvert_Continue()
+        ExcelConvert_Continue("MJNumber", AddressOf Excel_MJNumberConvert)
+    End Sub
+
+    Private Sub Excel_UCSConvert_Continue()
+        ExcelConvert_Continue("Unicode", AddressOf Excel_UCSConvert)
+    End Sub
+
+    ' 選択セルの種類が変わるか、空白になるまで変換を繰り返す（変換で選択位置が下に移らなければ終了）
+    Private Sub ExcelConvert_Continue(ByVal strKind As String, ByVal ConvertCell As Action)
+        Try
+            Do While ExcelTextCheck_2() = strKind
+                Dim intRow As Integer = xlRange.Row
+                ConvertCell()
+                If xlApp.Selection.Row = intRow Then Exit Do
+            Loop
+        Catch ex As Exception
+            MessageBox.Show(ex.Message)
+        End Try
+    End Sub
+#End Region
+
 #Region "ボタンの動き ''09.02.12"
 
     Private Sub cbFormSize_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cbFormSize.CheckedChanged
