@@ -65,15 +65,12 @@ Public Class Workbook
         Name = Path.GetFileName(Filename)
         If Path.GetExtension(Filename).ToLower() = ".txt" Then
             mBook = New XSSFWorkbook()
-            Dim sheet As ISheet = mBook.CreateSheet(WorkbookUtil.CreateSafeSheetName(Path.GetFileNameWithoutExtension(Filename)))
+            Dim sheet As New Worksheet(app, mBook.CreateSheet(WorkbookUtil.CreateSafeSheetName(Path.GetFileNameWithoutExtension(Filename))))
             Dim lines() As String = File.ReadAllLines(Filename)
             For r As Integer = 0 To lines.Length - 1
                 Dim fields() As String = lines(r).Split(ControlChars.Tab)
                 For c As Integer = 0 To fields.Length - 1
-                    If fields(c) <> "" Then
-                        If sheet.GetRow(r) Is Nothing Then sheet.CreateRow(r)
-                        sheet.GetRow(r).CreateCell(c).SetCellValue(fields(c))
-                    End If
+                    If fields(c) <> "" Then sheet.Cells(r + 1, c + 1).Value = fields(c)
                 Next
             Next
         Else
