@@ -312,6 +312,9 @@ Public Class Form1
                     '           MJ文字列を検索
                     ' 戻りはUnicode文字列（16進数）
                     strMJData = UCSToMJNumber(stUnicode)
+                    If strMJData = "" Then
+                        strMJData = "MJ999999"
+                    End If
                 Else
                     ' 1バイトスペース、全角スペース
                     Dim StrSearch As Integer = System.Convert.ToInt32(stUnicode, 16)
@@ -718,6 +721,9 @@ Public Class Form1
                     '           MJ文字列を検索
                     ' 戻りはUnicode文字列（16進数）
                     strMJ_Num = UCSToMJNumber(UCS)
+                    If strMJ_Num = "" Then
+                        strMJ_Num = "MJ999999"
+                    End If
                     strMJNumber = UCSToString6(UCS)
 
                 ElseIf UCS <> "" Then
@@ -1079,7 +1085,8 @@ Public Class Form1
 
             SfD = Nothing
             SaveFileDialogShow = blFileSv
-        Catch
+        Catch ex As Exception
+            MessageBox.Show(ex.Message)
             SaveFileDialogShow = False
         End Try
 
@@ -1329,6 +1336,11 @@ Public Class Form1
                             '           MJ文字列を検索
                             ' 戻りはUnicode文字列（16進数）
                             strMJData = UCSToMJNumber(stUnicode)
+                            If strMJData = "" Then
+                                strMJData = "MJ999999"
+                                strFMJ &= "外"
+                                blFMJ = True
+                            End If
                         Else
                             ' 1バイトスペース、全角スペース
                             Dim StrSearch As Integer = System.Convert.ToInt32(stUnicode, 16)
@@ -1529,6 +1541,9 @@ Public Class Form1
                             '           MJ文字列を検索
                             ' 戻りはUnicode文字列（16進数）
                             strMJ_Num = UCSToMJNumber(UCS)
+                            If strMJ_Num = "" Then
+                                strMJ_Num = "MJ999999"
+                            End If
                             strMJNumber = UCSToString6(UCS)
 
                         Else
@@ -1874,8 +1889,8 @@ Public Class Form1
                     Dim Txit As Integer = strFileName.LastIndexOf("\")
                     strFolderLPath = strFileName.Substring(0, Txit + 1)
 
-                    ' Excelを開く
-                    ExcelFileOpen(.FileName)
+                    ' Excelを開く（開けなければ何もしない）
+                    If ExcelFileOpen(.FileName) = False Then Exit Sub
                     blxlApp = True
 
                 Else

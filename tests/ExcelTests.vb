@@ -51,16 +51,16 @@ Public Class ExcelTests
 
     <Fact>
     Public Sub Convert_WritesEachKindBesideItsCell_AndAnEmptyCellIsSkipped()
-        Using f = Opened(Workbook("C1", "C1=高丂", "C2=MJ028901", "C3=U+9AD8"))
+        Using f = Opened(Workbook("C1", "C1=高丂一" & Char.ConvertFromUtf32(&HE0100), "C2=MJ028901", "C3=U+9AD8U+4E00_E0100"))
             For i = 1 To 3
                 Assert.Empty(Answer(Sub() f.btExcelMJConvert.PerformClick()))
             Next
             Assert.Equal({"変換"}, Answer(Sub() f.btExcelMJConvert.PerformClick()))
             Assert.Equal("C4", f.lbSelectRange.Text)
             Dim sheet = SavedSheet(f, TempPath("xlsx"))
-            Assert.Equal({"MJ028901MJ999999", "U+9AD8U+4E02", "外"}, {sheet.Cells(1, 4).Value, sheet.Cells(1, 5).Value, sheet.Cells(1, 6).Value})
+            Assert.Equal({"MJ028901MJ999999MJ999999", "U+9AD8U+4E02U+4E00_E0100", "外外"}, {sheet.Cells(1, 4).Value, sheet.Cells(1, 5).Value, sheet.Cells(1, 6).Value})
             Assert.Equal({"高", "U+9AD8"}, {sheet.Cells(2, 2).Value, sheet.Cells(2, 4).Value})
-            Assert.Equal({"高", "MJ028901"}, {sheet.Cells(3, 1).Value, sheet.Cells(3, 2).Value})
+            Assert.Equal({"高一" & Char.ConvertFromUtf32(&HE0100), "MJ028901MJ999999"}, {sheet.Cells(3, 1).Value, sheet.Cells(3, 2).Value})
         End Using
     End Sub
 
@@ -72,6 +72,19 @@ Public Class ExcelTests
             Assert.Equal({"MJ028901", "MJ025760", "MJ999999", Nothing}, {sheet.Cells(1, 3).Value, sheet.Cells(2, 3).Value, sheet.Cells(3, 3).Value, sheet.Cells(5, 3).Value})
             Assert.Equal({"U+9AD8", "U+8FBB_E0102", "U+4E02"}, {sheet.Cells(1, 4).Value, sheet.Cells(2, 4).Value, sheet.Cells(3, 4).Value})
             Assert.Equal("外", sheet.Cells(3, 5).Value)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub Open_AFileThatCannotBeRead_SaysSoOnce_AndOpensNothing()
+        Dim file = TempPath("xlsx")
+        IO.File.WriteAllText(file, "not a workbook")
+        Using f As New Form1()
+            Answer(Sub() f.Show())
+            Assert.Equal({"開くファイルを選択してください", ""}, Answer(Sub() f.btExcelOpenFileDialog.PerformClick(), file))
+            ' The window coming back to the front shows the selected cell only when a workbook is open.
+            Assert.Empty(Answer(Sub() GetType(Form).GetMethod("OnActivated", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f, {EventArgs.Empty})))
+            Assert.True(f.btExcelOpenFileDialog.Enabled)
         End Using
     End Sub
 

@@ -18,10 +18,10 @@ Public Class Form1Tests
     <Fact>
     Public Sub StringConvert_GivesMJNumbersAndUCS()
         Using f = Shown()
-            f.tbMJString.Text = "高 あ辻" & Char.ConvertFromUtf32(&HE0102) & "丂"
+            f.tbMJString.Text = "高 あ辻" & Char.ConvertFromUtf32(&HE0102) & "丂一" & Char.ConvertFromUtf32(&HE0100)
             Assert.Empty(Answer(Sub() f.btMJStringConvert.PerformClick()))
-            Assert.Equal("MJ028901 MJ100003MJ025760MJ999999", f.tbMJNumber.Text)
-            Assert.Equal("U+9AD8U+0020U+3042U+8FBB_E0102U+4E02", f.tbUCS.Text)
+            Assert.Equal("MJ028901 MJ100003MJ025760MJ999999MJ999999", f.tbMJNumber.Text)
+            Assert.Equal("U+9AD8U+0020U+3042U+8FBB_E0102U+4E02U+4E00_E0100", f.tbUCS.Text)
         End Using
     End Sub
 
@@ -38,10 +38,10 @@ Public Class Form1Tests
     <Fact>
     Public Sub UCSConvert_GivesTextAndMJNumbers()
         Using f = Shown()
-            f.tbUCS.Text = "U+9AD8U+8FBB_E0102U+4E02"
+            f.tbUCS.Text = "U+9AD8U+8FBB_E0102U+4E02U+4E00_E0100"
             Assert.Empty(Answer(Sub() f.btMJNumberUCSConvert.PerformClick()))
-            Assert.Equal("高辻" & Char.ConvertFromUtf32(&HE0102) & "丂", f.tbMJString.Text)
-            Assert.Equal("MJ028901MJ025760MJ999999", f.tbMJNumber.Text)
+            Assert.Equal("高辻" & Char.ConvertFromUtf32(&HE0102) & "丂一" & Char.ConvertFromUtf32(&HE0100), f.tbMJString.Text)
+            Assert.Equal("MJ028901MJ025760MJ999999MJ999999", f.tbMJNumber.Text)
         End Using
     End Sub
 
