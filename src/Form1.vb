@@ -284,7 +284,6 @@ Public Class Form1
 
             Dim strUnicode As String = ""
             Dim strMJData As String = ""
-            Dim strMJ_UCS As String = ""
             Dim strMJBumber As String = ""
 
             ReDim MJNum(19) ' MJ文字配列の大きさを指定
@@ -435,8 +434,8 @@ Public Class Form1
             Dim sydHS As Integer = System.Convert.ToInt32(HS, 16)
             Dim sydLS As Integer = System.Convert.ToInt32(LS, 16)
 
-            Dim ten As Integer = System.Convert.ToInt32(65536)
-            Dim tou As Integer = System.Convert.ToInt32(1024)
+            Dim ten As Integer = 65536
+            Dim tou As Integer = 1024
 
             SPToUnicode = System.Convert.ToString((ten + (sydHS - 55296) * tou + (sydLS - 56320)), 16).ToUpper()
 
@@ -529,17 +528,14 @@ Public Class Form1
 
                     Unicode = {System.Convert.ToByte(Lo), System.Convert.ToByte(Hi)}
                 Case 5
-                    Dim bun_ten As Integer = System.Convert.ToInt32(65536)
-                    Dim bun_tou As Integer = System.Convert.ToInt32(1024)
+                    Dim bun_ten As Integer = 65536
+                    Dim bun_tou As Integer = 1024
 
                     Dim bun_hi As Integer = System.Convert.ToInt32(System.Math.Floor((ret - bun_ten) / bun_tou))
-                    Dim bun_low As Integer = System.Convert.ToInt32((ret - bun_ten) Mod bun_tou)
+                    Dim bun_low As Integer = (ret - bun_ten) Mod bun_tou
 
-                    Dim Hi As Integer = System.Convert.ToInt32(bun_hi + 55296)
-                    Dim Low As Integer = System.Convert.ToInt32(bun_low + 56320)
-
-                    Dim Upper As String = System.Convert.ToString(Hi, 16).ToUpper()
-                    Dim Upper_Lower As String = System.Convert.ToString(Low, 16).ToUpper()
+                    Dim Hi As Integer = bun_hi + 55296
+                    Dim Low As Integer = bun_low + 56320
 
                     Dim HiH As Integer = Hi \ 256
                     Dim HiL As Integer = Hi Mod 256
@@ -549,17 +545,14 @@ Public Class Form1
 
                     Unicode = {System.Convert.ToByte(HiL), System.Convert.ToByte(HiH), System.Convert.ToByte(LowL), System.Convert.ToByte(LowH)}
                 Case 6
-                    Dim bun_ten As Integer = System.Convert.ToInt32(65536)
-                    Dim bun_tou As Integer = System.Convert.ToInt32(1024)
+                    Dim bun_ten As Integer = 65536
+                    Dim bun_tou As Integer = 1024
 
                     Dim bun_hi As Integer = System.Convert.ToInt32(System.Math.Floor((ret - bun_ten) / bun_tou))
-                    Dim bun_low As Integer = System.Convert.ToInt32((ret - bun_ten) Mod bun_tou)
+                    Dim bun_low As Integer = (ret - bun_ten) Mod bun_tou
 
-                    Dim Hi As Integer = System.Convert.ToInt32(bun_hi + 55296)
-                    Dim Low As Integer = System.Convert.ToInt32(bun_low + 56320)
-
-                    Dim Upper As String = System.Convert.ToString(Hi, 16).ToUpper()
-                    Dim Upper_Lower As String = System.Convert.ToString(Low, 16).ToUpper()
+                    Dim Hi As Integer = bun_hi + 55296
+                    Dim Low As Integer = bun_low + 56320
 
                     Dim HiH As Integer = Hi \ 256
                     Dim HiL As Integer = Hi Mod 256
@@ -630,8 +623,6 @@ Public Class Form1
             '------------------------------------------------
             ' テキストボックスにUnicodeを出す変換を行う
             '------------------------------------------------
-
-            Dim strMJString As String = ""
 
             Dim stUnicode As String = ""
             Dim strMJ_UCS As String = ""
@@ -820,8 +811,6 @@ Public Class Form1
 
         Try
 
-            Dim wkMoji As String = ""
-            Dim wkMJNumber As String = ""
             Dim wkUnicode As String = ""
 
             Dim rsRetT As IEnumerable(Of Hentaigana) = From n In arrayHentagana _
@@ -843,8 +832,6 @@ Public Class Form1
 
         Try
 
-            Dim wkMoji As String = ""
-            Dim wkMJNumber As String = ""
             Dim wkUnicode As String = ""
 
             Dim rsRetT As IEnumerable(Of HiraganaKatakana) = From n In arrayHiraganaKatakana _
@@ -867,7 +854,6 @@ Public Class Form1
     Private Function MJ6ToUnicodeSearch(ByVal strMJ As String) As String
 
         Try
-            Dim wkMJNumber As String = ""
             Dim wkUcs As String = ""
 
             Dim rsRetT As IEnumerable(Of MJDataMap) = From n In arrayMJMap _
@@ -1169,14 +1155,12 @@ Public Class Form1
                             Else
                                 'UNICODE文字列をバイト配列に変換します。
                                 Dim bytes As Byte() = System.Text.Encoding.UTF8.GetBytes(ReadString(i))
-                                Dim bytesCount As Integer = 0
 
                                 For j As Integer = 0 To ReadString(i).Length - 1
                                     ' UTF8に変換
-                                    Dim intStr As Integer = System.Convert.ToInt32(System.Convert.ToString(bytes(j), 16).ToUpper(), 16)
+                                    Dim intStr As Integer = bytes(j)
 
                                     If intStr < &H7F Then
-                                        bytesCount = bytesCount + 1
                                         blNum = False
                                     Else
                                         blNum = True
@@ -1305,7 +1289,6 @@ Public Class Form1
 
                     Dim strUnicode As String = ""
                     Dim strMJData As String = ""
-                    Dim strMJ_UCS As String = ""
                     Dim strMJBumber As String = ""
                     Dim strFMJ As String = ""
                     Dim blFMJ As Boolean = False
@@ -1419,7 +1402,6 @@ Public Class Form1
 
 
                     ' 変換を行う
-                    Dim encoding As Encoding = Encoding.Unicode
 
                     ' ＭＪ文字をセルから取得
                     Dim strMJArray() As String = ReadStr.Split(" ")
@@ -1428,8 +1410,6 @@ Public Class Form1
                     '------------------------------------------------
                     ' Unicodeを出す変換を行う
                     '------------------------------------------------
-
-                    Dim strMJString As String = ""
 
                     Dim stUnicode As String = ""
                     Dim strMJ_UCS As String = ""
@@ -1730,7 +1710,6 @@ Public Class Form1
     Private Sub TextCheck(ByVal strS As String)
 
         Try
-            Dim encoding As Encoding = Encoding.Unicode
 
             Dim teEnumerator As System.Globalization.TextElementEnumerator = _
                 System.Globalization.StringInfo.GetTextElementEnumerator(strS)
