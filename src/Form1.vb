@@ -46,20 +46,20 @@ Public Class Form1
         Public dicGaku As String               ' 「教育に関する漢字」の場合の小学校学年
 
         ' コンストラクタ
-        Public Sub New(ByVal id As String, ByVal mj As String, ByVal charname As String, ByVal unicode As String, ByVal moji As String, ByVal mojiunicoce As String, ByVal onka As String, ByVal koseki As String, ByVal gaku As String)
+        Public Sub New(ByVal id As String, ByVal mj As String, ByVal charname As String, ByVal unicode As String, ByVal moji As String, ByVal mojiunicode As String, ByVal onka As String, ByVal koseki As String, ByVal gaku As String)
             Me.dicID = id                       ' ID (001(平仮名)～)
             Me.dicMJ = mj                       ' MJ文字図形名
             Me.dicCharName = charname           ' 活字表記
             Me.dicUnicode = unicode             ' Unicode (変体仮名)
             Me.dicMoji = moji                   ' 該当平仮名
-            Me.dicMojiUnicode = mojiunicoce     ' 該当平仮名のUnicode
+            Me.dicMojiUnicode = mojiunicode     ' 該当平仮名のUnicode
             Me.dicOnka = onka                   ' 音価（該当平仮名の場合）
             Me.dicKoseki = koseki               ' 戸籍統一文字番号
             Me.dicGaku = gaku                   ' 「教育に関する漢字」の場合の小学校学年
         End Sub
     End Class
     ' 変体仮名の配列
-    Private arrayHentagana As Hentaigana()
+    Private arrayHentaigana As Hentaigana()
 
     Private Class HiraganaKatakana
         Public dicID As String             ' ID (平仮名:001～072,片仮名:073～131,変体仮名:6201～6391)
@@ -226,11 +226,11 @@ Public Class Form1
             strArray0_2 = strArray0_2.Replace(vbCr, "")
             Dim splitStr() As String = strArray0_2.Split("/"c)
 
-            ReDim arrayHentagana(splitStr.Length - 1)
+            ReDim arrayHentaigana(splitStr.Length - 1)
 
             For i As Integer = 0 To splitStr.Length - 1
                 Dim splitdatStr() = splitStr(i).Split(","c)
-                arrayHentagana(i) = New Hentaigana(splitdatStr(0), splitdatStr(1), splitdatStr(2), splitdatStr(3), splitdatStr(4), splitdatStr(5), splitdatStr(6), splitdatStr(7), splitdatStr(8))
+                arrayHentaigana(i) = New Hentaigana(splitdatStr(0), splitdatStr(1), splitdatStr(2), splitdatStr(3), splitdatStr(4), splitdatStr(5), splitdatStr(6), splitdatStr(7), splitdatStr(8))
             Next
 
 
@@ -284,7 +284,7 @@ Public Class Form1
 
             Dim strUnicode As String = ""
             Dim strMJData As String = ""
-            Dim strMJBumber As String = ""
+            Dim strMJNumber As String = ""
 
             ReDim MJNum(19) ' MJ文字配列の大きさを指定
             intMJCount = 0
@@ -322,7 +322,7 @@ Public Class Form1
                         strMJData = encoding.GetString(bytUnicode)
                     ElseIf StrSearch >= System.Convert.ToInt32("3040", 16) AndAlso StrSearch <= System.Convert.ToInt32("30FF", 16) Then
                         ' 平仮名・片仮名の変換
-                        strMJData = HiraganaKatakanaTpMJNumber(stUnicode)
+                        strMJData = HiraganaKatakanaToMJNumber(stUnicode)
                     ElseIf StrSearch >= System.Convert.ToInt32("1B000", 16) AndAlso StrSearch <= System.Convert.ToInt32("1B11F", 16) Then
                         ' 変体仮名の変換
                         strMJData = HentaiKanaToMJNumber(stUnicode)
@@ -335,7 +335,7 @@ Public Class Form1
                 End If
 
                 ' MJ文字テキストボックスに追加
-                strMJBumber &= strMJData
+                strMJNumber &= strMJData
 
                 If intMJCount < 20 Then
                     MJNum(intMJCount) = strMJData
@@ -347,7 +347,7 @@ Public Class Form1
             ' UCSテキストボックスに表示
             tbUCS.Text = strUnicode
             ' MJテキストボックスに表示
-            tbMJNumber.Text = strMJBumber
+            tbMJNumber.Text = strMJNumber
 
 
         Catch ex As Exception
@@ -572,7 +572,7 @@ Public Class Form1
     End Function
 #End Region
 
-    Private Function HiraganaKatakanaTpMJNumber(ByVal strUnicode As String) As String
+    Private Function HiraganaKatakanaToMJNumber(ByVal strUnicode As String) As String
         Try
             Dim strUCS As String = "U+" & strUnicode
             Dim MJNum As String = ""
@@ -585,10 +585,10 @@ Public Class Form1
                 MJNum = n.dicMJ
             Next
 
-            HiraganaKatakanaTpMJNumber = MJNum
+            HiraganaKatakanaToMJNumber = MJNum
 
         Catch
-            HiraganaKatakanaTpMJNumber = ""
+            HiraganaKatakanaToMJNumber = ""
         End Try
     End Function
 
@@ -597,7 +597,7 @@ Public Class Form1
             Dim strUCS As String = "U+" & strUnicode
             Dim MJNum As String = ""
 
-            Dim rsRetT As IEnumerable(Of Hentaigana) = From n In arrayHentagana _
+            Dim rsRetT As IEnumerable(Of Hentaigana) = From n In arrayHentaigana _
                 Where n.dicUnicode Like "*" & strUCS & "*" _
                 Select n
             For Each n In rsRetT
@@ -626,8 +626,8 @@ Public Class Form1
 
             Dim stUnicode As String = ""
             Dim strMJ_UCS As String = ""
-            Dim strMJNumber As String = ""
-            Dim stMJNumber As String = ""
+            Dim strUnicode As String = ""
+            Dim stMJString As String = ""
 
             ReDim MJNum(19) ' MJ文字配列の大きさを指定
             intMJCount = 0
@@ -645,10 +645,10 @@ Public Class Form1
                     strMJ_UCS = UCSToString6(stUnicode.Substring(2))
 
                     ' Unicodeテキストボックスに追加
-                    strMJNumber &= stUnicode
+                    strUnicode &= stUnicode
 
                     ' 文字列テキストボックスに追加
-                    stMJNumber &= strMJ_UCS
+                    stMJString &= strMJ_UCS
 
                     If intMJCount < 20 Then
                         MJNum(intMJCount) = MJNumb
@@ -660,8 +660,8 @@ Public Class Form1
                 If Not (i = (intMJArrayCount - 1)) Then
 
 
-                    strMJNumber &= "U+0020"
-                    stMJNumber &= " "
+                    strUnicode &= "U+0020"
+                    stMJString &= " "
                     If intMJCount < 20 Then
                         MJNum(intMJCount) = " "
                         intMJCount += 1
@@ -669,9 +669,9 @@ Public Class Form1
                 End If
             Next
             ' 文字列テキストボックスに表示
-            tbMJString.Text = stMJNumber
+            tbMJString.Text = stMJString
             ' UCSテキストボックスに表示
-            tbUCS.Text = strMJNumber
+            tbUCS.Text = strUnicode
 
         Catch ex As Exception
             MessageBox.Show(ex.Message)
@@ -693,8 +693,8 @@ Public Class Form1
 
             Dim UCS As String = ""
             Dim stMJString As String = ""
-            Dim strMJ_UCS As String = ""
             Dim strMJNumber As String = ""
+            Dim strMJ_UCS As String = ""
 
             ReDim MJNum(19) ' MJ文字配列の大きさを指定
             intMJCount = 0
@@ -715,7 +715,7 @@ Public Class Form1
                     If strMJ_Num = "" Then
                         strMJ_Num = "MJ999999"
                     End If
-                    strMJNumber = UCSToString6(UCS)
+                    strMJ_UCS = UCSToString6(UCS)
 
                 ElseIf UCS <> "" Then
                     ' 1バイトスペース、全角スペース
@@ -724,13 +724,13 @@ Public Class Form1
                     If UCS_rec = System.Convert.ToInt32("0020", 16) OrElse UCS_rec = System.Convert.ToInt32("3000", 16) Then
                         Dim Unicode_Str() As Byte = UnicodeByteData("0020")
 
-                        strMJNumber = encoding.GetString(Unicode_Str)
-                        strMJ_Num = strMJNumber
+                        strMJ_UCS = encoding.GetString(Unicode_Str)
+                        strMJ_Num = strMJ_UCS
                     ElseIf UCS_rec >= System.Convert.ToInt32("3040", 16) AndAlso UCS_rec <= System.Convert.ToInt32("30FF", 16) Then
-                        strMJNumber = UCSToString6(UCS)
-                        strMJ_Num = HiraganaKatakanaTpMJNumber(UCS)
+                        strMJ_UCS = UCSToString6(UCS)
+                        strMJ_Num = HiraganaKatakanaToMJNumber(UCS)
                     ElseIf UCS_rec >= System.Convert.ToInt32("1B000", 16) AndAlso UCS_rec <= System.Convert.ToInt32("1B11F", 16) Then
-                        strMJNumber = UCSToString6(UCS)
+                        strMJ_UCS = UCSToString6(UCS)
                         strMJ_Num = HentaiKanaToMJNumber(UCS)
 
                     Else
@@ -739,15 +739,15 @@ Public Class Form1
                             strMJ_Num = "MJ999999"
                         End If
 
-                        strMJNumber = UCSToString6(UCS)
+                        strMJ_UCS = UCSToString6(UCS)
                     End If
 
                 End If
 
                 ' 文字列テキストボックスに追加
-                stMJString &= strMJNumber
+                stMJString &= strMJ_UCS
                 ' MJテキストボックスに追加
-                strMJ_UCS &= strMJ_Num
+                strMJNumber &= strMJ_Num
 
                 If intMJCount < 20 Then
                     MJNum(intMJCount) = strMJ_Num
@@ -759,7 +759,7 @@ Public Class Form1
             ' 文字列テキストボックスに表示
             tbMJString.Text = stMJString
             ' MJテキストボックスに表示
-            tbMJNumber.Text = strMJ_UCS
+            tbMJNumber.Text = strMJNumber
 
         Catch ex As Exception
             MessageBox.Show(ex.Message)
@@ -813,7 +813,7 @@ Public Class Form1
 
             Dim wkUnicode As String = ""
 
-            Dim rsRetT As IEnumerable(Of Hentaigana) = From n In arrayHentagana _
+            Dim rsRetT As IEnumerable(Of Hentaigana) = From n In arrayHentaigana _
                 Where n.dicMJ = strMJ _
                 Select n
             For Each n In rsRetT
@@ -1289,7 +1289,7 @@ Public Class Form1
 
                     Dim strUnicode As String = ""
                     Dim strMJData As String = ""
-                    Dim strMJBumber As String = ""
+                    Dim strMJNumber As String = ""
                     Dim strFMJ As String = ""
                     Dim blFMJ As Boolean = False
 
@@ -1332,7 +1332,7 @@ Public Class Form1
                                 strMJData = encoding.GetString(bytUnicode)
                             ElseIf StrSearch >= System.Convert.ToInt32("3040", 16) AndAlso StrSearch <= System.Convert.ToInt32("30FF", 16) Then
                                 ' 平仮名・片仮名の変換
-                                strMJData = HiraganaKatakanaTpMJNumber(stUnicode)
+                                strMJData = HiraganaKatakanaToMJNumber(stUnicode)
                             ElseIf StrSearch >= System.Convert.ToInt32("1B000", 16) AndAlso StrSearch <= System.Convert.ToInt32("1B11F", 16) Then
                                 ' 変体仮名の変換
                                 strMJData = HentaiKanaToMJNumber(stUnicode)
@@ -1347,7 +1347,7 @@ Public Class Form1
                         End If
 
                         ' MJ文字を追加
-                        strMJBumber &= strMJData
+                        strMJNumber &= strMJData
 
                         If intMJCount < 20 Then
                             MJNum(intMJCount) = strMJData
@@ -1358,7 +1358,7 @@ Public Class Form1
 
                     ' 2つ右へ Unicode,MJNumberと右に1つあくため
                     .Cells(intRow, intCols + 2).Value() = strUnicode
-                    .Cells(intRow, intCols + 1).Value() = strMJBumber
+                    .Cells(intRow, intCols + 1).Value() = strMJNumber
                     If blFMJ = True Then
                         .Cells(intRow, intCols + 3).Value() = strFMJ
                         blFMJ = False
@@ -1413,8 +1413,8 @@ Public Class Form1
 
                     Dim stUnicode As String = ""
                     Dim strMJ_UCS As String = ""
-                    Dim strMJNumber As String = ""
-                    Dim stMJNumber As String = ""
+                    Dim strUnicode As String = ""
+                    Dim stMJString As String = ""
 
                     ReDim MJNum(19) ' MJ文字配列の大きさを指定
                     intMJCount = 0
@@ -1432,10 +1432,10 @@ Public Class Form1
                             strMJ_UCS = UCSToString6(stUnicode.Substring(2))
 
                             ' Unicodeを追加
-                            strMJNumber &= stUnicode
+                            strUnicode &= stUnicode
 
                             ' 文字列を追加
-                            stMJNumber &= strMJ_UCS
+                            stMJString &= strMJ_UCS
 
                             If intMJCount < 20 Then
                                 MJNum(intMJCount) = MJNumb
@@ -1446,8 +1446,8 @@ Public Class Form1
                         ' １バイトスペース
                         If Not (i = (intMJArrayCount - 1)) Then
 
-                            strMJNumber &= "U+0020"
-                            stMJNumber &= " "
+                            strUnicode &= "U+0020"
+                            stMJString &= " "
                             If intMJCount < 20 Then
                                 MJNum(intMJCount) = " "
                                 intMJCount += 1
@@ -1455,9 +1455,9 @@ Public Class Form1
                         End If
                     Next
                     ' 1つ左へ 文字列用の座標
-                    .Cells(intRow, intCols - 1).Value() = stMJNumber
+                    .Cells(intRow, intCols - 1).Value() = stMJString
                     ' 1つ右へ Unicode用の座標
-                    .Cells(intRow, intCols + 1).Value() = strMJNumber
+                    .Cells(intRow, intCols + 1).Value() = strUnicode
                 End If
                 .Cells(intRow + 1, intCols).Select()
             End With
@@ -1502,8 +1502,8 @@ Public Class Form1
 
                     Dim UCS As String = ""
                     Dim stMJString As String = ""
-                    Dim strMJ_UCS As String = ""
                     Dim strMJNumber As String = ""
+                    Dim strMJ_UCS As String = ""
 
                     ReDim MJNum(19) ' MJ文字配列の大きさを指定
                     intMJCount = 0
@@ -1524,7 +1524,7 @@ Public Class Form1
                             If strMJ_Num = "" Then
                                 strMJ_Num = "MJ999999"
                             End If
-                            strMJNumber = UCSToString6(UCS)
+                            strMJ_UCS = UCSToString6(UCS)
 
                         Else
                             ' 1バイトスペース、全角スペース
@@ -1532,27 +1532,27 @@ Public Class Form1
                             If UCS_rec = System.Convert.ToInt32("0020", 16) OrElse UCS_rec = System.Convert.ToInt32("3000", 16) Then
                                 Dim Unicode_Str() As Byte = UnicodeByteData("0020")
 
-                                strMJNumber = encoding.GetString(Unicode_Str)
-                                strMJ_Num = strMJNumber
+                                strMJ_UCS = encoding.GetString(Unicode_Str)
+                                strMJ_Num = strMJ_UCS
                             ElseIf UCS_rec >= System.Convert.ToInt32("3040", 16) AndAlso UCS_rec <= System.Convert.ToInt32("30FF", 16) Then
-                                strMJNumber = UCSToString6(UCS)
-                                strMJ_Num = HiraganaKatakanaTpMJNumber(UCS)
+                                strMJ_UCS = UCSToString6(UCS)
+                                strMJ_Num = HiraganaKatakanaToMJNumber(UCS)
                             ElseIf UCS_rec >= System.Convert.ToInt32("1B000", 16) AndAlso UCS_rec <= System.Convert.ToInt32("1B11F", 16) Then
-                                strMJNumber = UCSToString6(UCS)
+                                strMJ_UCS = UCSToString6(UCS)
                                 strMJ_Num = HentaiKanaToMJNumber(UCS)
                             Else
                                 strMJ_Num = UCSToMJNumber(UCS)
                                 If strMJ_Num = "" Then
                                     strMJ_Num = "MJ999999"
                                 End If
-                                strMJNumber = UCSToString6(UCS)
+                                strMJ_UCS = UCSToString6(UCS)
                             End If
                         End If
 
                         ' 文字列を追加
-                        stMJString &= strMJNumber
+                        stMJString &= strMJ_UCS
                         ' MJ文字図形名を追加
-                        strMJ_UCS &= strMJ_Num
+                        strMJNumber &= strMJ_Num
 
                         If intMJCount < 20 Then
                             MJNum(intMJCount) = strMJ_Num
@@ -1564,7 +1564,7 @@ Public Class Form1
                     '2つ左へ　対象元がUnicodeのため、左の2つをStringとMJNumber
                     .Cells(intRow, intCols - 2).Value() = stMJString
                     '1つ左にMJNumber
-                    .Cells(intRow, intCols - 1).Value() = strMJ_UCS
+                    .Cells(intRow, intCols - 1).Value() = strMJNumber
                 End If
                 ' 選択位置を下に移す
                 .Cells(intRow + 1, intCols).Select()
