@@ -612,7 +612,7 @@ Public Class Form1
         End Try
     End Function
 
-#Region "MJNumebrConvert 09.02.18"
+#Region "MJNumberConvert 09.02.18"
     ' 表示されたMJ文字を変換する
     Private Sub MJNumberConvert()
         Try
